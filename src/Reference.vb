@@ -9,6 +9,69 @@ Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
+<WebServiceBinding([Namespace]:="http://tempuri.org/")>  _
+Public Class wsReport
+    Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+    Public Event HelloWorldCompleted(ByVal sender As Object, ByVal e As HelloWorldCompletedEventArgs)
+
+    Public Event DataFillCompleted(ByVal sender As Object, ByVal e As DataFillCompletedEventArgs)
+
+    Public Event DataFillLimitCompleted(ByVal sender As Object, ByVal e As DataFillLimitCompletedEventArgs)
+
+    Public Sub New()
+        Me.Url = "http://localhost:8080/wsReport.asmx"
+    End Sub
+
+    <SoapDocumentMethod("http://tempuri.org/HelloWorld")>  _
+    Public Function HelloWorld() As String
+        Return CType(Me.Invoke("HelloWorld", New Object(-1) {})(0),String)
+    End Function
+
+    Public Sub HelloWorldAsync(ByVal userState As Object)
+        Me.InvokeAsync("HelloWorld", New Object(-1) {}, AddressOf Me.OnHelloWorldOperationCompleted, userState)
+    End Sub
+
+    Private Sub OnHelloWorldOperationCompleted(ByVal arg As Object)
+        With CType(arg,InvokeCompletedEventArgs)
+            RaiseEvent HelloWorldCompleted(Me, New HelloWorldCompletedEventArgs(.Results, .Error, .Cancelled, .UserState))
+        End With
+    End Sub
+
+    <SoapDocumentMethod("http://tempuri.org/DataFill")>  _
+    Public Function DataFill(ByRef dataset As DataSet) As Boolean
+        Dim results() As Object = Me.Invoke("DataFill", New Object() {dataset})
+        dataset = CType(results(1),DataSet)
+        Return CType(results(0),Boolean)
+    End Function
+
+    Public Sub DataFillAsync(ByVal dataset As DataSet, ByVal userState As Object)
+        Me.InvokeAsync("DataFill", New Object() {dataset}, AddressOf Me.OnDataFillOperationCompleted, userState)
+    End Sub
+
+    Private Sub OnDataFillOperationCompleted(ByVal arg As Object)
+        With CType(arg,InvokeCompletedEventArgs)
+            RaiseEvent DataFillCompleted(Me, New DataFillCompletedEventArgs(.Results, .Error, .Cancelled, .UserState))
+        End With
+    End Sub
+
+    <SoapDocumentMethod("http://tempuri.org/DataFillLimit")>  _
+    Public Function DataFillLimit(ByRef dataset As DataSet, ByVal limit As Integer) As Boolean
+        Dim results() As Object = Me.Invoke("DataFillLimit", New Object() {dataset, limit})
+        dataset = CType(results(1),DataSet)
+        Return CType(results(0),Boolean)
+    End Function
+
+    Public Sub DataFillLimitAsync(ByVal dataset As DataSet, ByVal limit As Integer, ByVal userState As Object)
+        Me.InvokeAsync("DataFillLimit", New Object() {dataset, limit}, AddressOf Me.OnDataFillLimitOperationCompleted, userState)
+    End Sub
+
+    Private Sub OnDataFillLimitOperationCompleted(ByVal arg As Object)
+        With CType(arg,InvokeCompletedEventArgs)
+            RaiseEvent DataFillLimitCompleted(Me, New DataFillLimitCompletedEventArgs(.Results, .Error, .Cancelled, .UserState))
+        End With
+    End Sub
+End Class
 
 <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.5420"),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
